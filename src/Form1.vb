@@ -1,0 +1,794 @@
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Dim Pre_Sampled As Long         'プレサンプル数
+    Dim Post_Sampled As Long        'ポストサンプル数
+    ''' <summary>
+    ''' Status(0) is passed to Fcad416_Get_Status as the start of the status block, and Status(1) is
+    ''' tested for bit value 16 below.
+    ''' </summary>
+    Dim Status() As Long
+    ''' <summary>
+    ''' Paint draws only while this equals -1, the value True takes when stored in an Integer. Any
+    ''' other value leaves the picture box untouched.
+    ''' </summary>
+    Dim In_Use As Integer           '使用中に１
+
+    ''' <summary>
+    ''' Samples are interleaved by channel: sample i of channel j sits at pData(j + i *
+    ''' Channel_Number). Every read size and index below depends on this value, and (Pre_Sampled +
+    ''' Post_Sampled) * Channel_Number must stay within the 8388609 elements of pData.
+    ''' </summary>
+    Dim Channel_Number As Long      'チャンネル数
+
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    ''' <summary>
+    ''' Its SelectedIndex, not the item text, scales the pre-trigger count, so the order of its
+    ''' items matters.
+    ''' </summary>
+    Friend WithEvents ComboBox11 As System.Windows.Forms.ComboBox
+    Friend WithEvents TextBox10 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox9 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox8 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox7 As System.Windows.Forms.TextBox
+
+    ''' <summary>
+    ''' Clears the chart, draws the centre axis and reference levels, reads the board status and
+    ''' both sample blocks, then plots each channel. Every read failure shows a message box and
+    ''' returns.
+    ''' </summary>
+    Private Sub pictureBox1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+        Dim i, j As Long
+        Dim X1, Y1, X2, Y2, Y3, DataLostMarkerPosX As Single
+        Dim V_center, V_Scale, V_max, V_min, Sampling_Period, Delay_Time, Width2, Heg2 As Single
+        Dim g As Graphics
+        g = e.Graphics
+        Dim SolidBrush1 As New SolidBrush(Color.White)
+        Dim pData() As Short
+
+        Dim DataLostMarker As Double
+
+        Dim PSData As Single
+        Dim ReadDllData As Long
+        Dim BoardNo As Integer
+
+        '▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽
+        ReDim pData(8388608)  'プロットデータ
+        ' Board 0 is the first board, and every DLL call below uses it.
+        BoardNo = 0     '１枚目のボード
+
+        If In_Use = -1 Then     'データ表示中Ｍ
+            ' Width and height are read before the box is moved and resized below, so every
+            ' coordinate in this pass is scaled to the size the box had on entry.
+            Width2 = PictureBox1.Width
+            Heg2 = PictureBox1.Height
+
+            PictureBox1.BackColor = Color.White
+
+            PictureBox1.Left = 30
+            PictureBox1.Top = 220
+            PictureBox1.Height = 370
+            PictureBox1.Width = 650
+
+            g.FillRectangle(SolidBrush1, 30, 220, Width2, Heg2)  'クリア
+            ' CSng throws InvalidCastException when the text is not a number, and the paint then
+            ' ends with that exception.
+            V_center = CSng(TextBox7.Text)          'CSng() -> Singleに変換
+            V_Scale = CSng(TextBox8.Text)           'Vルゴ幅
+
+            ' A zero scale would make V_max equal V_min, and every Y below would then divide by
+            ' zero, so 1 is used instead. A negative scale is kept and turns the chart upside
+            ' down.
+            If V_Scale = 0 Then
+                V_Scale = 1
+            End If
+
+            ' For example, a centre of 32768 and a scale of 32768 give V_max 65536 and V_min 0,
+            ' the full unsigned sample range.
+            V_max = V_center + V_Scale
+            V_min = V_center - V_Scale
+
+            ' The string is converted to a number when it is multiplied, so a value of 10 becomes
+            ' 2560. These two levels are drawn as aqua lines only when they lie strictly inside
+            ' V_min..V_max, so a level exactly on an edge is not shown.
+            Sampling_Period = TextBox9.Text * 256
+            Delay_Time = TextBox10.Text * 256
+
+            ' The marker ratio is total samples over pre-trigger samples, and the marker X is
+            ' Width2 divided by it. It is worked out from the counts held before the status read
+            ' below, so a Pre_Sampled recomputed there does not move the marker in this pass.
+            If Pre_Sampled > 1 And Post_Sampled > 1 Then            'DataLostMarker
+                DataLostMarker = (Pre_Sampled + Post_Sampled - 1) / Pre_Sampled
+
+            ElseIf Pre_Sampled And Post_Sampled = 1 Then
+                ' For example, 4 pre samples and 1 post sample give a ratio of 5 / 4 = 1.25, which
+                ' places the marker at 0.8 of the width.
+                DataLostMarker = (Pre_Sampled + Post_Sampled) / Pre_Sampled
+            Else
+                ' A ratio of 1 puts the marker at the right edge, x = Width2. A Pre_Sampled of 0
+                ' or 1 always ends up here, so the ratio never divides by zero.
+                DataLostMarker = 1
+            End If
+
+            '■　グラフクリア
+            g.FillRectangle(SolidBrush1, 0, 0, Width2, Heg2)
+            ' A sample equal to V_center maps to Heg2 / 2, so this red line marks the centre
+            ' value.
+            g.DrawLine(Pens.Red, 0, Heg2 / 2, Width2, Heg2 / 2)    'X軸
+            If Sampling_Period < V_max And Sampling_Period > V_min Then
+                Y3 = Heg2 * (V_max - Sampling_Period) / (V_max - V_min)
+                g.DrawLine(Pens.Aqua, 0, Y3, Width2, Y3)
+            End If
+            If V_min < Delay_Time And V_max > Delay_Time Then
+                Y3 = Heg2 * (V_max - Delay_Time) / (V_max - V_min)
+                g.DrawLine(Pens.Aqua, 0, Y3, Width2, Y3)
+            End If
+
+            'ステータスを見る
+            ReadDllData = Fcad416_Get_Status(BoardNo, Post_Sampled, Pre_Sampled, Status(0)) '正常ならreturnに０が返る
+
+            '0 (OK), Other値 (NG) -> Module1.vb
+
+            If ReadDllData <> 0 Then
+                ' Returning here keeps the axis and reference lines already drawn but shows no
+                ' traces. MsgBox is modal, so the handler waits until the box is closed.
+                MsgBox("ステータスエラー")
+                Exit Sub
+            End If
+
+            ' Only when bit value 16 of Status(1) is set is the pre-trigger count taken from
+            ' ComboBox11. Otherwise the count held from before stays.
+            If (Status(1) And 16) = 16 Then
+                ' The "/" is floating division, and the result is rounded when it is stored in the
+                ' Long. With index 2 on 4 channels this gives 2 * 1048576 / 4 = 524288 samples per
+                ' channel. A Channel_Number of 0 gives NaN here, and the conversion to Long throws
+                ' OverflowException.
+                Pre_Sampled = ComboBox11.SelectedIndex * 1048576 / Channel_Number    '（数）*（１２５ｋ　２５０ｋ　５００ｋ　Ｍ）-> コンボボックスに登録されてある場所
+                'ComboBox11.SelectedIndex -> 選択されたインデックス	
+            End If
+
+            ' When both counts are 0, nothing is read and only the axis and reference lines
+            ' remain.
+            If Post_Sampled + Pre_Sampled > 0 Then
+
+                ' Post-trigger samples land right after the pre-trigger block, at index
+                ' Pre_Sampled * Channel_Number, so pData ends up holding the whole record in time
+                ' order. The last argument is a byte count at two bytes per Short sample. For
+                ' example, 1000 samples on 4 channels give 8000 bytes.
+                ReadDllData = Fcad416_Read_DllData(BoardNo, Post_Sampled, 0, pData(Pre_Sampled * Channel_Number), Post_Sampled * Channel_Number * 2)
+                'Dll内のデータを読み込む	
+                If ReadDllData <> 0 Then
+                    MsgBox("Read Dll エラー")
+
+                    Exit Sub
+                End If
+
+                ' The trigger marker is drawn only when pre-trigger samples exist. With none,
+                ' pData holds post-trigger data alone, starting at index 0.
+                If Pre_Sampled > 0 Then
+                    'Read直前のデータを読み込む
+                    ReadDllData = Fcad416_Read_DirectRam(BoardNo, Pre_Sampled, 0, pData(0), Pre_Sampled * Channel_Number * 2)
+                    'RAM内のデータを読み込む	
+                    If ReadDllData <> 0 Then
+                        MsgBox("Read RAM エラー")
+
+                        Exit Sub
+                    End If
+
+                    ' For example, 1000 pre and 3000 post samples give a ratio of 3999 / 1000 =
+                    ' 3.999, so on a 650-pixel chart the line sits near x = 162.5, between the
+                    ' pre- and post-trigger data.
+                    DataLostMarkerPosX = Width2 / DataLostMarker   'X軸線
+                    g.DrawLine(Pens.Blue, DataLostMarkerPosX, 0, DataLostMarkerPosX, Heg2)
+                End If
+                ' Each channel is drawn as its own black polyline over the same axes. The branches
+                ' below differ only in the value of j.
+                For j = 0 To Channel_Number - 1       '（１〜８）
+                    If j = 0 Then
+                        ' Turns the signed Short back into an unsigned code from 0 to 65535. For
+                        ' example, -1 becomes 65535 and -32768 becomes 32768. V_center, V_Scale
+                        ' and the reference levels are compared in these raw codes.
+                        If pData(j) < 0 Then
+                            PSData = 65536 + pData(j)
+                        Else
+                            PSData = pData(j)
+                        End If
+
+                        ' Maps V_max to the top (0) and V_min to the bottom (Heg2). With V_max
+                        ' 65536, V_min 0, Heg2 370 and a sample of 16384, Y = 370 * 49152 / 65536
+                        ' = 277.5.
+                        Y1 = Heg2 * (V_max - PSData) / (V_max - V_min)
+
+
+                        ' Samples outside V_min..V_max are pinned to the top or bottom row instead
+                        ' of being drawn outside the box.
+                        If Y1 >= Heg2 Then
+                            Y1 = Heg2 - 1
+                        ElseIf Y1 < 0 Then
+                            Y1 = 0
+                        End If
+
+                        X1 = 0
+                        ' With fewer than two post-trigger samples, only a 20-pixel flat stub at
+                        ' the first sample is drawn, even when many pre-trigger samples were read.
+                        If Post_Sampled < 2 Then
+                            X2 = X1 + 20
+                            Y2 = Y1
+                            g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                        Else
+                            ' Sample 0 already set Y1 above, so the loop starts at 1 and joins
+                            ' each point to the one before it.
+                            For i = 1 To Post_Sampled + Pre_Sampled - 1
+                                If pData(j + i * Channel_Number) < 0 Then
+                                    PSData = 65536 + pData(j + i * Channel_Number)
+                                Else
+                                    PSData = pData(j + i * Channel_Number)
+                                End If
+
+                                ' Spreads the points over the width by the total count. The last
+                                ' point, at i = total - 1, stops one step short of the right edge:
+                                ' for 1000 samples on a 650-pixel chart it lands at 649.35.
+                                X2 = Width2 * i / (Post_Sampled + Pre_Sampled)
+                                Y2 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                                If Y2 >= Heg2 Then
+                                    Y2 = Heg2 - 1
+                                ElseIf Y2 < 0 Then
+                                    Y2 = 0
+                                End If
+                                g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                                ' Carries this end point forward as the start of the next segment.
+                                X1 = X2
+                                Y1 = Y2
+                            Next i
+                        End If
+                    ElseIf j = 1 Then
+                        ' Same steps as channel 0, with j giving this channel's offset within each
+                        ' interleaved group.
+                        If pData(j) < 0 Then
+                            PSData = 65536 + pData(j)
+                        Else
+                            PSData = pData(j)
+                        End If
+                        Y1 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                        If Y1 >= Heg2 Then
+                            Y1 = Heg2 - 1
+                        ElseIf Y1 < 0 Then
+                            Y1 = 0
+                        End If
+                        X1 = 0
+                        If Post_Sampled < 2 Then
+                            X2 = X1 + 20
+                            Y2 = Y1
+                            g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                        Else
+                            For i = 1 To Post_Sampled + Pre_Sampled - 1
+                                If pData(j + i * Channel_Number) < 0 Then
+                                    PSData = 65536 + pData(j + i * Channel_Number)
+                                Else
+                                    PSData = pData(j + i * Channel_Number)
+                                End If
+                                X2 = Width2 * i / (Post_Sampled + Pre_Sampled)
+                                Y2 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                                If Y2 >= Heg2 Then
+                                    Y2 = Heg2 - 1
+                                ElseIf Y2 < 0 Then
+                                    Y2 = 0
+                                End If
+                                g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                                X1 = X2
+                                Y1 = Y2
+                            Next i
+                        End If
+                    ElseIf j = 2 Then
+                        If pData(j) < 0 Then
+                            PSData = 65536 + pData(j)
+                        Else
+                            PSData = pData(j)
+                        End If
+                        Y1 = Heg2 * (V_max - PSData) / (V_max - V_min)
+
+                        If Y1 >= Heg2 Then
+                            Y1 = Heg2 - 1
+                        ElseIf Y1 < 0 Then
+                            Y1 = 0
+                        End If
+                        X1 = 0
+                        If Post_Sampled < 2 Then
+                            X2 = X1 + 20
+                            Y2 = Y1
+                            g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                        Else
+                            For i = 1 To Post_Sampled + Pre_Sampled - 1
+                                If pData(j + i * Channel_Number) < 0 Then
+                                    PSData = 65536 + pData(j + i * Channel_Number)
+                                Else
+                                    PSData = pData(j + i * Channel_Number)
+                                End If
+                                X2 = Width2 * i / (Post_Sampled + Pre_Sampled)
+                                Y2 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                                If Y2 >= Heg2 Then
+                                    Y2 = Heg2 - 1
+                                ElseIf Y2 < 0 Then
+                                    Y2 = 0
+                                End If
+                                g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                                X1 = X2
+                                Y1 = Y2
+                            Next i
+                        End If
+                    ElseIf j = 3 Then
+                        If pData(j) < 0 Then
+                            PSData = 65536 + pData(j)
+                        Else
+                            PSData = pData(j)
+                        End If
+                        Y1 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                        If Y1 >= Heg2 Then
+                            Y1 = Heg2 - 1
+                        ElseIf Y1 < 0 Then
+                            Y1 = 0
+                        End If
+                        X1 = 0
+                        If Post_Sampled < 2 Then
+                            X2 = X1 + 20
+                            Y2 = Y1
+                            g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                        Else
+                            For i = 1 To Post_Sampled + Pre_Sampled - 1
+                                If pData(j + i * Channel_Number) < 0 Then
+                                    PSData = 65536 + pData(j + i * Channel_Number)
+                                Else
+                                    PSData = pData(j + i * Channel_Number)
+                                End If
+                                X2 = Width2 * i / (Post_Sampled + Pre_Sampled)
+                                Y2 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                                If Y2 >= Heg2 Then
+                                    Y2 = Heg2 - 1
+                                ElseIf Y2 < 0 Then
+                                    Y2 = 0
+                                End If
+                                g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                                X1 = X2
+                                Y1 = Y2
+                            Next i
+                        End If
+                    ElseIf j = 4 Then
+                        If pData(j) < 0 Then
+                            PSData = 65536 + pData(j)
+                        Else
+                            PSData = pData(j)
+                        End If
+                        Y1 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                        If Y1 >= Heg2 Then
+                            Y1 = Heg2 - 1
+                        ElseIf Y1 < 0 Then
+                            Y1 = 0
+                        End If
+                        X1 = 0
+                        If Post_Sampled < 2 Then
+                            X2 = X1 + 20
+                            Y2 = Y1
+                            g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                        Else
+                            For i = 1 To Post_Sampled + Pre_Sampled - 1
+                                If pData(j + i * Channel_Number) < 0 Then
+                                    PSData = 65536 + pData(j + i * Channel_Number)
+                                Else
+                                    PSData = pData(j + i * Channel_Number)
+                                End If
+                                X2 = Width2 * i / (Post_Sampled + Pre_Sampled)
+                                Y2 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                                If Y2 >= Heg2 Then
+                                    Y2 = Heg2 - 1
+                                ElseIf Y2 < 0 Then
+                                    Y2 = 0
+                                End If
+                                g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                                X1 = X2
+                                Y1 = Y2
+                            Next i
+                        End If
+                    ElseIf j = 5 Then
+                        If pData(j) < 0 Then
+                            PSData = 65536 + pData(j)
+                        Else
+                            PSData = pData(j)
+                        End If
+                        Y1 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                        If Y1 >= Heg2 Then
+                            Y1 = Heg2 - 1
+                        ElseIf Y1 < 0 Then
+                            Y1 = 0
+                        End If
+                        X1 = 0
+                        If Post_Sampled < 2 Then
+                            X2 = X1 + 20
+                            Y2 = Y1
+                            g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                        Else
+                            For i = 1 To Post_Sampled + Pre_Sampled - 1
+                                If pData(j + i * Channel_Number) < 0 Then
+                                    PSData = 65536 + pData(j + i * Channel_Number)
+                                Else
+                                    PSData = pData(j + i * Channel_Number)
+                                End If
+                                X2 = Width2 * i / (Post_Sampled + Pre_Sampled)
+                                Y2 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                                If Y2 >= Heg2 Then
+                                    Y2 = Heg2 - 1
+                                ElseIf Y2 < 0 Then
+                                    Y2 = 0
+                                End If
+                                g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                                X1 = X2
+                                Y1 = Y2
+                            Next i
+                        End If
+                    ElseIf j = 6 Then
+                        If pData(j) < 0 Then
+                            PSData = 65536 + pData(j)
+                        Else
+                            PSData = pData(j)
+                        End If
+                        Y1 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                        If Y1 >= Heg2 Then
+                            Y1 = Heg2 - 1
+                        ElseIf Y1 < 0 Then
+                            Y1 = 0
+                        End If
+                        X1 = 0
+                        If Post_Sampled < 2 Then
+                            X2 = X1 + 20
+                            Y2 = Y1
+                            g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                        Else
+                            For i = 1 To Post_Sampled + Pre_Sampled - 1
+                                If pData(j + i * Channel_Number) < 0 Then
+                                    PSData = 65536 + pData(j + i * Channel_Number)
+                                Else
+                                    PSData = pData(j + i * Channel_Number)
+                                End If
+                                X2 = Width2 * i / (Post_Sampled + Pre_Sampled)
+                                Y2 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                                If Y2 >= Heg2 Then
+                                    Y2 = Heg2 - 1
+                                ElseIf Y2 < 0 Then
+                                    Y2 = 0
+                                End If
+                                g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                                X1 = X2
+                                Y1 = Y2
+                            Next i
+                        End If
+                    ElseIf j = 7 Then
+                        If pData(j) < 0 Then
+                            PSData = 65536 + pData(j)
+                        Else
+                            PSData = pData(j)
+                        End If
+                        Y1 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                        If Y1 >= Heg2 Then
+                            Y1 = Heg2 - 1
+                        ElseIf Y1 < 0 Then
+                            Y1 = 0
+                        End If
+                        X1 = 0
+                        If Post_Sampled < 2 Then
+                            X2 = X1 + 20
+                            Y2 = Y1
+                            g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                        Else
+                            For i = 1 To Post_Sampled + Pre_Sampled - 1
+                                If pData(j + i * Channel_Number) < 0 Then
+                                    PSData = 65536 + pData(j + i * Channel_Number)
+                                Else
+                                    PSData = pData(j + i * Channel_Number)
+                                End If
+                                X2 = Width2 * i / (Post_Sampled + Pre_Sampled)
+                                Y2 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                                If Y2 >= Heg2 Then
+                                    Y2 = Heg2 - 1
+                                ElseIf Y2 < 0 Then
+                                    Y2 = 0
+                                End If
+                                g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                                X1 = X2
+                                Y1 = Y2
+                            Next i
+                        End If
+                    ElseIf j = 8 Then
+                        If pData(j) < 0 Then
+                            PSData = 65536 + pData(j)
+                        Else
+                            PSData = pData(j)
+                        End If
+                        Y1 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                        If Y1 >= Heg2 Then
+                            Y1 = Heg2 - 1
+                        ElseIf Y1 < 0 Then
+                            Y1 = 0
+                        End If
+                        X1 = 0
+                        If Post_Sampled < 2 Then
+                            X2 = X1 + 20
+                            Y2 = Y1
+                            g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                        Else
+                            For i = 1 To Post_Sampled + Pre_Sampled - 1
+                                If pData(j + i * Channel_Number) < 0 Then
+                                    PSData = 65536 + pData(j + i * Channel_Number)
+                                Else
+                                    PSData = pData(j + i * Channel_Number)
+                                End If
+                                X2 = Width2 * i / (Post_Sampled + Pre_Sampled)
+                                Y2 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                                If Y2 >= Heg2 Then
+                                    Y2 = Heg2 - 1
+                                ElseIf Y2 < 0 Then
+                                    Y2 = 0
+                                End If
+                                g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                                X1 = X2
+                                Y1 = Y2
+                            Next i
+                        End If
+                    ElseIf j = 9 Then
+                        If pData(j) < 0 Then
+                            PSData = 65536 + pData(j)
+                        Else
+                            PSData = pData(j)
+                        End If
+                        Y1 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                        If Y1 >= Heg2 Then
+                            Y1 = Heg2 - 1
+                        ElseIf Y1 < 0 Then
+                            Y1 = 0
+                        End If
+                        X1 = 0
+                        If Post_Sampled < 2 Then
+                            X2 = X1 + 20
+                            Y2 = Y1
+                            g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                        Else
+                            For i = 1 To Post_Sampled + Pre_Sampled - 1
+                                If pData(j + i * Channel_Number) < 0 Then
+                                    PSData = 65536 + pData(j + i * Channel_Number)
+                                Else
+                                    PSData = pData(j + i * Channel_Number)
+                                End If
+                                X2 = Width2 * i / (Post_Sampled + Pre_Sampled)
+                                Y2 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                                If Y2 >= Heg2 Then
+                                    Y2 = Heg2 - 1
+                                ElseIf Y2 < 0 Then
+                                    Y2 = 0
+                                End If
+                                g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                                X1 = X2
+                                Y1 = Y2
+                            Next i
+                        End If
+                    ElseIf j = 10 Then
+                        If pData(j) < 0 Then
+                            PSData = 65536 + pData(j)
+                        Else
+                            PSData = pData(j)
+                        End If
+                        Y1 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                        If Y1 >= Heg2 Then
+                            Y1 = Heg2 - 1
+                        ElseIf Y1 < 0 Then
+                            Y1 = 0
+                        End If
+                        X1 = 0
+                        If Post_Sampled < 2 Then
+                            X2 = X1 + 20
+                            Y2 = Y1
+                            g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                        Else
+                            For i = 1 To Post_Sampled + Pre_Sampled - 1
+                                If pData(j + i * Channel_Number) < 0 Then
+                                    PSData = 65536 + pData(j + i * Channel_Number)
+                                Else
+                                    PSData = pData(j + i * Channel_Number)
+                                End If
+                                X2 = Width2 * i / (Post_Sampled + Pre_Sampled)
+                                Y2 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                                If Y2 >= Heg2 Then
+                                    Y2 = Heg2 - 1
+                                ElseIf Y2 < 0 Then
+                                    Y2 = 0
+                                End If
+                                g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                                X1 = X2
+                                Y1 = Y2
+                            Next i
+                        End If
+                    ElseIf j = 11 Then
+                        If pData(j) < 0 Then
+                            PSData = 65536 + pData(j)
+                        Else
+                            PSData = pData(j)
+                        End If
+                        Y1 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                        If Y1 >= Heg2 Then
+                            Y1 = Heg2 - 1
+                        ElseIf Y1 < 0 Then
+                            Y1 = 0
+                        End If
+                        X1 = 0
+                        If Post_Sampled < 2 Then
+                            X2 = X1 + 20
+                            Y2 = Y1
+                            g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                        Else
+                            For i = 1 To Post_Sampled + Pre_Sampled - 1
+                                If pData(j + i * Channel_Number) < 0 Then
+                                    PSData = 65536 + pData(j + i * Channel_Number)
+                                Else
+                                    PSData = pData(j + i * Channel_Number)
+                                End If
+                                X2 = Width2 * i / (Post_Sampled + Pre_Sampled)
+                                Y2 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                                If Y2 >= Heg2 Then
+                                    Y2 = Heg2 - 1
+                                ElseIf Y2 < 0 Then
+                                    Y2 = 0
+                                End If
+                                g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                                X1 = X2
+                                Y1 = Y2
+                            Next i
+                        End If
+                    ElseIf j = 12 Then
+                        If pData(j) < 0 Then
+                            PSData = 65536 + pData(j)
+                        Else
+                            PSData = pData(j)
+                        End If
+                        Y1 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                        If Y1 >= Heg2 Then
+                            Y1 = Heg2 - 1
+                        ElseIf Y1 < 0 Then
+                            Y1 = 0
+                        End If
+                        X1 = 0
+                        If Post_Sampled < 2 Then
+                            X2 = X1 + 20
+                            Y2 = Y1
+                            g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                        Else
+                            For i = 1 To Post_Sampled + Pre_Sampled - 1
+                                If pData(j + i * Channel_Number) < 0 Then
+                                    PSData = 65536 + pData(j + i * Channel_Number)
+                                Else
+                                    PSData = pData(j + i * Channel_Number)
+                                End If
+                                X2 = Width2 * i / (Post_Sampled + Pre_Sampled)
+                                Y2 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                                If Y2 >= Heg2 Then
+                                    Y2 = Heg2 - 1
+                                ElseIf Y2 < 0 Then
+                                    Y2 = 0
+                                End If
+                                g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                                X1 = X2
+                                Y1 = Y2
+                            Next i
+                        End If
+                    ElseIf j = 13 Then
+                        If pData(j) < 0 Then
+                            PSData = 65536 + pData(j)
+                        Else
+                            PSData = pData(j)
+                        End If
+                        Y1 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                        If Y1 >= Heg2 Then
+                            Y1 = Heg2 - 1
+                        ElseIf Y1 < 0 Then
+                            Y1 = 0
+                        End If
+                        X1 = 0
+                        If Post_Sampled < 2 Then
+                            X2 = X1 + 20
+                            Y2 = Y1
+                            g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                        Else
+                            For i = 1 To Post_Sampled + Pre_Sampled - 1
+                                If pData(j + i * Channel_Number) < 0 Then
+                                    PSData = 65536 + pData(j + i * Channel_Number)
+                                Else
+                                    PSData = pData(j + i * Channel_Number)
+                                End If
+                                X2 = Width2 * i / (Post_Sampled + Pre_Sampled)
+                                Y2 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                                If Y2 >= Heg2 Then
+                                    Y2 = Heg2 - 1
+                                ElseIf Y2 < 0 Then
+                                    Y2 = 0
+                                End If
+                                g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                                X1 = X2
+                                Y1 = Y2
+                            Next i
+                        End If
+                    ElseIf j = 14 Then
+                        If pData(j) < 0 Then
+                            PSData = 65536 + pData(j)
+                        Else
+                            PSData = pData(j)
+                        End If
+                        Y1 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                        If Y1 >= Heg2 Then
+                            Y1 = Heg2 - 1
+                        ElseIf Y1 < 0 Then
+                            Y1 = 0
+                        End If
+                        X1 = 0
+                        If Post_Sampled < 2 Then
+                            X2 = X1 + 20
+                            Y2 = Y1
+                            g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                        Else
+                            For i = 1 To Post_Sampled + Pre_Sampled - 1
+                                If pData(j + i * Channel_Number) < 0 Then
+                                    PSData = 65536 + pData(j + i * Channel_Number)
+                                Else
+                                    PSData = pData(j + i * Channel_Number)
+                                End If
+                                X2 = Width2 * i / (Post_Sampled + Pre_Sampled)
+                                Y2 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                                If Y2 >= Heg2 Then
+                                    Y2 = Heg2 - 1
+                                ElseIf Y2 < 0 Then
+                                    Y2 = 0
+                                End If
+                                g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                                X1 = X2
+                                Y1 = Y2
+                            Next i
+                        End If
+                    Else
+                        ' Channels from 15 upward take this branch, with the same steps as channel
+                        ' 0.
+                        If pData(j) < 0 Then
+                            PSData = 65536 + pData(j)
+                        Else
+                            PSData = pData(j)
+                        End If
+                        Y1 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                        If Y1 >= Heg2 Then
+                            Y1 = Heg2 - 1
+                        ElseIf Y1 < 0 Then
+                            Y1 = 0
+                        End If
+                        X1 = 0
+                        If Post_Sampled < 2 Then
+                            X2 = X1 + 20
+                            Y2 = Y1
+                            g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                        Else
+                            For i = 1 To Post_Sampled + Pre_Sampled - 1
+                                If pData(j + i * Channel_Number) < 0 Then
+                                    PSData = 65536 + pData(j + i * Channel_Number)
+                                Else
+                                    PSData = pData(j + i * Channel_Number)
+                                End If
+                                X2 = Width2 * i / (Post_Sampled + Pre_Sampled)
+                                Y2 = Heg2 * (V_max - PSData) / (V_max - V_min)
+                                If Y2 >= Heg2 Then
+                                    Y2 = Heg2 - 1
+                                ElseIf Y2 < 0 Then
+                                    Y2 = 0
+                                End If
+                                g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
+                                X1 = X2
+                                Y1 = Y2
+                            Next i
+                        End If
+                    End If
+                Next j
+            End If
+        End If
+    End Sub
+End Class
