@@ -4,7 +4,8 @@ Partial Public Class Form1
     ''' <summary>
     ''' Every call passes board_no(0), so the first entry picks the board.
     ''' </summary>
-    Dim board_no() As Short
+    Dim board_no(0) As Short
+    Dim num_board As Short
     Dim indata, outdata As Byte
 
     Friend WithEvents TextBox15 As System.Windows.Forms.TextBox
@@ -13,6 +14,23 @@ Partial Public Class Form1
     Friend WithEvents TextBox18 As System.Windows.Forms.TextBox
     Friend WithEvents TextBox17 As System.Windows.Forms.TextBox
 
+
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim Ret As Long
+
+        'ドライバオープン
+        Ret = Fcad416_Open_Driver(num_board, board_no(0))
+
+        If Ret <> 0 Then
+            MsgBox("ドライバオープンでエラー発生")
+            Exit Sub
+        End If
+    End Sub
+
+    Private Sub Form1_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        'ドライバクローズ
+        Fcad416_Close_Driver()
+    End Sub
 
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim Ret As Long
