@@ -32,7 +32,7 @@ Partial Public Class Form1
         Fcad416_Close_Driver()
     End Sub
 
-    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         Dim Ret As Long
 
         '入力
@@ -49,7 +49,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         Dim Ret As Long
 
         '出力
@@ -74,7 +74,7 @@ Partial Public Class Form1
         Ret = Fcad416_Out_Aux(board_no(0), outdata)
     End Sub
 
-    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         Dim Ret As Long
 
 

@@ -7,7 +7,7 @@ Partial Public Class Form1
     ''' Status(0) is passed to Fcad416_Get_Status as the start of the status block, and Status(1) is
     ''' tested for bit value 16 below.
     ''' </summary>
-    Dim Status() As Long
+    Dim Status(1) As Integer
     ''' <summary>
     ''' Paint draws only while this equals -1, the value True takes when stored in an Integer. Any
     ''' other value leaves the picture box untouched.
