@@ -20,7 +20,10 @@ Partial Class Form1
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.PictureBox1 = New System.Windows.Forms.PictureBox
+        Me.ComboBox1 = New System.Windows.Forms.ComboBox
+        Me.TextBox1 = New System.Windows.Forms.TextBox
         Me.ComboBox11 = New System.Windows.Forms.ComboBox
+        Me.Button1 = New System.Windows.Forms.Button
         Me.TextBox7 = New System.Windows.Forms.TextBox
         Me.TextBox8 = New System.Windows.Forms.TextBox
         Me.TextBox9 = New System.Windows.Forms.TextBox
@@ -33,6 +36,8 @@ Partial Class Form1
         Me.Button8 = New System.Windows.Forms.Button
         Me.Button9 = New System.Windows.Forms.Button
         Me.Button10 = New System.Windows.Forms.Button
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.Label2 = New System.Windows.Forms.Label
         Me.Label3 = New System.Windows.Forms.Label
         Me.Label4 = New System.Windows.Forms.Label
         Me.Label5 = New System.Windows.Forms.Label
@@ -46,6 +51,38 @@ Partial Class Form1
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(30, 10)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Text = "チャンネル数"
+        '
+        'ComboBox1
+        '
+        Me.ComboBox1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBox1.Items.AddRange(New Object() {"1", "2", "4", "8"})
+        Me.ComboBox1.Location = New System.Drawing.Point(30, 28)
+        Me.ComboBox1.Name = "ComboBox1"
+        Me.ComboBox1.SelectedIndex = 0
+        Me.ComboBox1.Size = New System.Drawing.Size(150, 20)
+        Me.ComboBox1.TabIndex = 0
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(200, 10)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Text = "ポストトリガスキャン数"
+        '
+        'TextBox1
+        '
+        Me.TextBox1.Location = New System.Drawing.Point(200, 28)
+        Me.TextBox1.Name = "TextBox1"
+        Me.TextBox1.Size = New System.Drawing.Size(150, 19)
+        Me.TextBox1.TabIndex = 1
+        Me.TextBox1.Text = "1000"
+        '
         'Label3
         '
         Me.Label3.AutoSize = True
@@ -56,10 +93,20 @@ Partial Class Form1
         'ComboBox11
         '
         Me.ComboBox11.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBox11.Items.AddRange(New Object() {"0", "1M", "2M", "3M", "4M", "5M", "6M", "7M"})
         Me.ComboBox11.Location = New System.Drawing.Point(370, 28)
         Me.ComboBox11.Name = "ComboBox11"
+        Me.ComboBox11.SelectedIndex = 0
         Me.ComboBox11.Size = New System.Drawing.Size(150, 20)
         Me.ComboBox11.TabIndex = 2
+        '
+        'Button1
+        '
+        Me.Button1.Location = New System.Drawing.Point(540, 26)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Size = New System.Drawing.Size(150, 23)
+        Me.Button1.TabIndex = 3
+        Me.Button1.Text = "サンプリング開始"
         '
         'Label4
         '
@@ -230,8 +277,13 @@ Partial Class Form1
         'Form1
         '
         Me.ClientSize = New System.Drawing.Size(710, 610)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.ComboBox1)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.TextBox1)
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.ComboBox11)
+        Me.Controls.Add(Me.Button1)
         Me.Controls.Add(Me.Label4)
         Me.Controls.Add(Me.TextBox7)
         Me.Controls.Add(Me.Label5)
@@ -261,9 +313,14 @@ Partial Class Form1
         Me.PerformLayout()
 
     End Sub
+    Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents Button8 As System.Windows.Forms.Button
     Friend WithEvents Button9 As System.Windows.Forms.Button
     Friend WithEvents Button10 As System.Windows.Forms.Button
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents Label5 As System.Windows.Forms.Label

@@ -33,11 +33,48 @@ Partial Public Class Form1
     Friend WithEvents TextBox7 As System.Windows.Forms.TextBox
 
     ''' <summary>
+    ''' Tells the board which channels to scan and how much pre-trigger memory to keep, samples,
+    ''' then has the chart drawn. A nonzero answer shows a message box and ends the click.
+    ''' </summary>
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Dim Ret As Long
+        Dim i As Long
+        Dim Scan_Order() As Integer
+
+        Channel_Number = ComboBox1.Text         'チャンネル数
+        ReDim Scan_Order(Channel_Number - 1)
+        For i = 0 To Channel_Number - 1
+            Scan_Order(i) = i                   'スキャン順
+        Next i
+
+        Ret = Fcad416_Set_SampCh(board_no(0), Channel_Number, Scan_Order(0), 0)
+        If Ret <> 0 Then
+            MsgBox("チャンネル設定関数でエラー発生")
+            Exit Sub
+        End If
+
+        Ret = Fcad416_Set_Memory(board_no(0), ComboBox11.SelectedIndex)
+        If Ret <> 0 Then
+            MsgBox("メモリ設定関数でエラー発生")
+            Exit Sub
+        End If
+
+        Ret = Fcad416_Start_Samp(TextBox1.Text)
+        If Ret <> 0 Then
+            MsgBox("サンプリング開始関数でエラー発生")
+            Exit Sub
+        End If
+
+        In_Use = True
+        PictureBox1.Refresh()
+    End Sub
+
+    ''' <summary>
     ''' Clears the chart, draws the centre axis and reference levels, reads the board status and
     ''' both sample blocks, then plots each channel. Every read failure shows a message box and
     ''' returns.
     ''' </summary>
-    Private Sub pictureBox1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub pictureBox1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox1.Paint
         Dim i, j As Long
         Dim X1, Y1, X2, Y2, Y3, DataLostMarkerPosX As Single
         Dim V_center, V_Scale, V_max, V_min, Sampling_Period, Delay_Time, Width2, Heg2 As Single
@@ -94,22 +131,6 @@ Partial Public Class Form1
             Sampling_Period = TextBox9.Text * 256
             Delay_Time = TextBox10.Text * 256
 
-            ' The marker ratio is total samples over pre-trigger samples, and the marker X is
-            ' Width2 divided by it. It is worked out from the counts held before the status read
-            ' below, so a Pre_Sampled recomputed there does not move the marker in this pass.
-            If Pre_Sampled > 1 And Post_Sampled > 1 Then            'DataLostMarker
-                DataLostMarker = (Pre_Sampled + Post_Sampled - 1) / Pre_Sampled
-
-            ElseIf Pre_Sampled And Post_Sampled = 1 Then
-                ' For example, 4 pre samples and 1 post sample give a ratio of 5 / 4 = 1.25, which
-                ' places the marker at 0.8 of the width.
-                DataLostMarker = (Pre_Sampled + Post_Sampled) / Pre_Sampled
-            Else
-                ' A ratio of 1 puts the marker at the right edge, x = Width2. A Pre_Sampled of 0
-                ' or 1 always ends up here, so the ratio never divides by zero.
-                DataLostMarker = 1
-            End If
-
             '■　グラフクリア
             g.FillRectangle(SolidBrush1, 0, 0, Width2, Heg2)
             ' A sample equal to V_center maps to Heg2 / 2, so this red line marks the centre
@@ -145,6 +166,22 @@ Partial Public Class Form1
                 ' OverflowException.
                 Pre_Sampled = ComboBox11.SelectedIndex * 1048576 / Channel_Number    '（数）*（１２５ｋ　２５０ｋ　５００ｋ　Ｍ）-> コンボボックスに登録されてある場所
                 'ComboBox11.SelectedIndex -> 選択されたインデックス	
+            End If
+
+            ' The marker ratio is total samples over pre-trigger samples, and the marker X is
+            ' Width2 divided by it. It is worked out from the counts just read from the board,
+            ' after the recount from ComboBox11, so it falls at this measurement's boundary.
+            If Pre_Sampled > 1 And Post_Sampled > 1 Then            'DataLostMarker
+                DataLostMarker = (Pre_Sampled + Post_Sampled - 1) / Pre_Sampled
+
+            ElseIf Pre_Sampled And Post_Sampled = 1 Then
+                ' For example, 4 pre samples and 1 post sample give a ratio of 5 / 4 = 1.25, which
+                ' places the marker at 0.8 of the width.
+                DataLostMarker = (Pre_Sampled + Post_Sampled) / Pre_Sampled
+            Else
+                ' A ratio of 1 puts the marker at the right edge, x = Width2. A Pre_Sampled of 0
+                ' or 1 always ends up here, so the ratio never divides by zero.
+                DataLostMarker = 1
             End If
 
             ' When both counts are 0, nothing is read and only the axis and reference lines
