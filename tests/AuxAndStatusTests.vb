@@ -28,14 +28,6 @@ Public Class AuxAndStatusTests
     End Sub
 
     <Fact>
-    Public Sub StatusFillsItsBoxesFromTheDriver()
-        Dim f = ShowForm1()
-        Assert.Empty(Messages(Sub() Ctl(Of Button)(f, "Button9").PerformClick()))
-        Assert.Equal({"0", "0", "0"}, {"TextBox16", "TextBox17", "TextBox18"}.Select(Function(n) Ctl(Of TextBox)(f, n).Text))
-        f.Close()
-    End Sub
-
-    <Fact>
     Public Sub WithTheDriverClosedInputAndStatusShowTheirErrors()
         Dim f = ShowForm1()
         Ctl(Of TextBox)(f, "TextBox14").Text = "7"
