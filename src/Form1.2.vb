@@ -56,7 +56,7 @@ Partial Public Class Form1
         If TextBox15.Text = "" Then
             MsgBox("出力データ未設定")
             Exit Sub
-        ElseIf Asc(TextBox15.Text) >= Asc("0") And Asc(TextBox15.Text) <= Asc("9") Then
+        ElseIf Asc(TextBox15.Text) >= Asc("0") And Asc(TextBox15.Text) <= Asc("9") AndAlso Byte.TryParse(TextBox15.Text, outdata) Then
             outdata = TextBox15.Text
         ElseIf Asc(TextBox15.Text) >= Asc("A") And Asc(TextBox15.Text) <= Asc("F") Then
             ' 'C' gives 67 - 65 + 10 = 12.
@@ -72,6 +72,9 @@ Partial Public Class Form1
         ' Keeps the low four bits so one hex digit reaches the output; 19 would become 3.
         outdata = outdata And 15
         Ret = Fcad416_Out_Aux(board_no(0), outdata)
+        If Ret <> 0 Then
+            MsgBox("汎用出力関数でエラー発生")
+        End If
     End Sub
 
     Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click

@@ -24,6 +24,8 @@ Public Class AuxAndStatusTests
         Assert.Equal("5", Ctl(Of TextBox)(f, "TextBox14").Text)
         Assert.Equal({"出力データ不適切"}, WriteThenRead(f, "x"))
         Assert.Equal("5", Ctl(Of TextBox)(f, "TextBox14").Text)
+        Assert.Equal({"出力データ不適切"}, WriteThenRead(f, "1A"))
+        Assert.Equal("5", Ctl(Of TextBox)(f, "TextBox14").Text)
         f.Close()
     End Sub
 
