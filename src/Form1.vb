@@ -59,7 +59,7 @@ Partial Public Class Form1
             Exit Sub
         End If
 
-        Ret = Fcad416_Start_Samp(TextBox1.Text)
+        Ret = Fcad416_Start_Samp(Val(TextBox1.Text))
         If Ret <> 0 Then
             MsgBox("サンプリング開始関数でエラー発生")
             Exit Sub
@@ -71,8 +71,8 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Clears the chart, draws the centre axis and reference levels, reads the board status and
-    ''' both sample blocks, then plots each channel. Every read failure shows a message box and
-    ''' returns.
+    ''' both sample blocks, then plots each channel. Every read failure stops the drawing until the
+    ''' next start, shows a message box and returns.
     ''' </summary>
     Private Sub pictureBox1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox1.Paint
         Dim i, j As Long
@@ -80,7 +80,7 @@ Partial Public Class Form1
         Dim V_center, V_Scale, V_max, V_min, Sampling_Period, Delay_Time, Width2, Heg2 As Single
         Dim g As Graphics
         g = e.Graphics
-        Dim SolidBrush1 As New SolidBrush(Color.White)
+        Dim SolidBrush1 As Brush = Brushes.White
         Dim pData() As Short
 
         Dim DataLostMarker As Double
@@ -108,10 +108,9 @@ Partial Public Class Form1
             PictureBox1.Width = 650
 
             g.FillRectangle(SolidBrush1, 30, 220, Width2, Heg2)  'クリア
-            ' CSng throws InvalidCastException when the text is not a number, and the paint then
-            ' ends with that exception.
-            V_center = CSng(TextBox7.Text)          'CSng() -> Singleに変換
-            V_Scale = CSng(TextBox8.Text)           'Vルゴ幅
+            ' Val reads the number that the text starts with, and 0 when it starts with none.
+            V_center = CSng(Val(TextBox7.Text))     'CSng() -> Singleに変換
+            V_Scale = CSng(Val(TextBox8.Text))      'Vルゴ幅
 
             ' A zero scale would make V_max equal V_min, and every Y below would then divide by
             ' zero, so 1 is used instead. A negative scale is kept and turns the chart upside
@@ -125,11 +124,11 @@ Partial Public Class Form1
             V_max = V_center + V_Scale
             V_min = V_center - V_Scale
 
-            ' The string is converted to a number when it is multiplied, so a value of 10 becomes
+            ' Val reads the number in each text box, 0 when there is none, so a value of 10 becomes
             ' 2560. These two levels are drawn as aqua lines only when they lie strictly inside
             ' V_min..V_max, so a level exactly on an edge is not shown.
-            Sampling_Period = TextBox9.Text * 256
-            Delay_Time = TextBox10.Text * 256
+            Sampling_Period = Val(TextBox9.Text) * 256
+            Delay_Time = Val(TextBox10.Text) * 256
 
             '■　グラフクリア
             g.FillRectangle(SolidBrush1, 0, 0, Width2, Heg2)
@@ -152,7 +151,9 @@ Partial Public Class Form1
 
             If ReadDllData <> 0 Then
                 ' Returning here keeps the axis and reference lines already drawn but shows no
-                ' traces. MsgBox is modal, so the handler waits until the box is closed.
+                ' traces. Drawing stops until the next start, so the repaints that follow the
+                ' modal box draw nothing and show no second box.
+                In_Use = False
                 MsgBox("ステータスエラー")
                 Exit Sub
             End If
@@ -195,6 +196,7 @@ Partial Public Class Form1
                 ReadDllData = Fcad416_Read_DllData(BoardNo, Post_Sampled, 0, pData(Pre_Sampled * Channel_Number), Post_Sampled * Channel_Number * 2)
                 'Dll内のデータを読み込む	
                 If ReadDllData <> 0 Then
+                    In_Use = False
                     MsgBox("Read Dll エラー")
 
                     Exit Sub
@@ -207,6 +209,7 @@ Partial Public Class Form1
                     ReadDllData = Fcad416_Read_DirectRam(BoardNo, Pre_Sampled, 0, pData(0), Pre_Sampled * Channel_Number * 2)
                     'RAM内のデータを読み込む	
                     If ReadDllData <> 0 Then
+                        In_Use = False
                         MsgBox("Read RAM エラー")
 
                         Exit Sub

@@ -88,7 +88,7 @@ Public Class ChartTests
     End Sub
 
     <Fact>
-    Public Sub WithTheDriverClosedThePaintLeavesOnlyTheAxisAndLevels()
+    Public Sub WithTheDriverClosedThePaintLeavesOnlyTheAxisAndLevelsAndShowsItsErrorOnce()
         Dim f = Start("1", "0", "1000")
         Dim b As Bitmap = Nothing
         Fcad416_Close_Driver()
@@ -97,6 +97,22 @@ Public Class ChartTests
         Assert.Equal({"ステータスエラー"}, Messages(Sub() b = Drawn(f)))
         AssertAxisAndLevels(b)
         Assert.Equal(0, Traces(b))
+        Assert.Empty(Messages(Sub() Drawn(f)))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub EmptyOrNonNumericBoxesReadAsZero()
+        Dim f = Start("1", "0", "")
+        Assert.Equal(0, Traces(Drawn(f)))
+        f.Close()
+        f = Start("1", "0", "1000")
+        Ctl(Of TextBox)(f, "TextBox7").Text = ""
+        Ctl(Of TextBox)(f, "TextBox10").Text = "x"
+        ' Centred on 0, the level read from "x" lies on the centre line.
+        Dim b = Drawn(f)
+        Assert.Equal(1, Traces(b))
+        Assert.True(Has(b, 3, 185, Color.Aqua))
         f.Close()
     End Sub
 
