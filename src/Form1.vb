@@ -77,7 +77,7 @@ Partial Public Class Form1
     Private Sub pictureBox1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox1.Paint
         Dim i, j As Long
         Dim X1, Y1, X2, Y2, Y3, DataLostMarkerPosX As Single
-        Dim V_center, V_Scale, V_max, V_min, Sampling_Period, Delay_Time, Width2, Heg2 As Single
+        Dim V_center, V_Scale, V_max, V_min, Level1, Level2, Width2, Heg2 As Single
         Dim g As Graphics
         g = e.Graphics
         Dim SolidBrush1 As Brush = Brushes.White
@@ -86,7 +86,7 @@ Partial Public Class Form1
         Dim DataLostMarker As Double
 
         Dim PSData As Single
-        Dim ReadDllData As Long
+        Dim Ret As Long
         Dim BoardNo As Integer
 
         '▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽▼▽
@@ -127,29 +127,29 @@ Partial Public Class Form1
             ' Val reads the number in each text box, 0 when there is none, so a value of 10 becomes
             ' 2560. These two levels are drawn as aqua lines only when they lie strictly inside
             ' V_min..V_max, so a level exactly on an edge is not shown.
-            Sampling_Period = Val(TextBox9.Text) * 256
-            Delay_Time = Val(TextBox10.Text) * 256
+            Level1 = Val(TextBox9.Text) * 256
+            Level2 = Val(TextBox10.Text) * 256
 
             '■　グラフクリア
             g.FillRectangle(SolidBrush1, 0, 0, Width2, Heg2)
             ' A sample equal to V_center maps to Heg2 / 2, so this red line marks the centre
             ' value.
             g.DrawLine(Pens.Red, 0, Heg2 / 2, Width2, Heg2 / 2)    'X軸
-            If Sampling_Period < V_max And Sampling_Period > V_min Then
-                Y3 = Heg2 * (V_max - Sampling_Period) / (V_max - V_min)
+            If Level1 < V_max And Level1 > V_min Then
+                Y3 = Heg2 * (V_max - Level1) / (V_max - V_min)
                 g.DrawLine(Pens.Aqua, 0, Y3, Width2, Y3)
             End If
-            If V_min < Delay_Time And V_max > Delay_Time Then
-                Y3 = Heg2 * (V_max - Delay_Time) / (V_max - V_min)
+            If V_min < Level2 And V_max > Level2 Then
+                Y3 = Heg2 * (V_max - Level2) / (V_max - V_min)
                 g.DrawLine(Pens.Aqua, 0, Y3, Width2, Y3)
             End If
 
             'ステータスを見る
-            ReadDllData = Fcad416_Get_Status(BoardNo, Post_Sampled, Pre_Sampled, Status(0)) '正常ならreturnに０が返る
+            Ret = Fcad416_Get_Status(BoardNo, Post_Sampled, Pre_Sampled, Status(0)) '正常ならreturnに０が返る
 
             '0 (OK), Other値 (NG) -> Module1.vb
 
-            If ReadDllData <> 0 Then
+            If Ret <> 0 Then
                 ' Returning here keeps the axis and reference lines already drawn but shows no
                 ' traces. Drawing stops until the next start, so the repaints that follow the
                 ' modal box draw nothing and show no second box.
@@ -193,9 +193,9 @@ Partial Public Class Form1
                 ' Pre_Sampled * Channel_Number, so pData ends up holding the whole record in time
                 ' order. The last argument is a byte count at two bytes per Short sample. For
                 ' example, 1000 samples on 4 channels give 8000 bytes.
-                ReadDllData = Fcad416_Read_DllData(BoardNo, Post_Sampled, 0, pData(Pre_Sampled * Channel_Number), Post_Sampled * Channel_Number * 2)
+                Ret = Fcad416_Read_DllData(BoardNo, Post_Sampled, 0, pData(Pre_Sampled * Channel_Number), Post_Sampled * Channel_Number * 2)
                 'Dll内のデータを読み込む	
-                If ReadDllData <> 0 Then
+                If Ret <> 0 Then
                     In_Use = False
                     MsgBox("Read Dll エラー")
 
@@ -206,9 +206,9 @@ Partial Public Class Form1
                 ' pData holds post-trigger data alone, starting at index 0.
                 If Pre_Sampled > 0 Then
                     'Read直前のデータを読み込む
-                    ReadDllData = Fcad416_Read_DirectRam(BoardNo, Pre_Sampled, 0, pData(0), Pre_Sampled * Channel_Number * 2)
+                    Ret = Fcad416_Read_DirectRam(BoardNo, Pre_Sampled, 0, pData(0), Pre_Sampled * Channel_Number * 2)
                     'RAM内のデータを読み込む	
-                    If ReadDllData <> 0 Then
+                    If Ret <> 0 Then
                         In_Use = False
                         MsgBox("Read RAM エラー")
 
