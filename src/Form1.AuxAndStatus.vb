@@ -60,9 +60,9 @@ Partial Public Class Form1
             outdata = TextBox15.Text
         ElseIf Asc(TextBox15.Text) >= Asc("A") And Asc(TextBox15.Text) <= Asc("F") Then
             ' 'C' gives 67 - 65 + 10 = 12.
-            outdata = Int(Asc(TextBox15.Text) - Asc("A") + 10)
+            outdata = Asc(TextBox15.Text) - Asc("A") + 10
         ElseIf Asc(TextBox15.Text) >= Asc("a") And Asc(TextBox15.Text) <= Asc("f") Then
-            outdata = Int(Asc(TextBox15.Text) - Asc("a") + 10)
+            outdata = Asc(TextBox15.Text) - Asc("a") + 10
         Else
             MsgBox("出力データ不適切")
             Exit Sub

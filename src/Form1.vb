@@ -9,8 +9,8 @@ Partial Public Class Form1
     ''' </summary>
     Dim Status(1) As Integer
     ''' <summary>
-    ''' Paint draws only while this equals -1, the value True takes when stored in an Integer. Any
-    ''' other value leaves the picture box untouched.
+    ''' Paint draws only while this is True, stored in the Integer as -1. Any other value leaves the
+    ''' picture box untouched.
     ''' </summary>
     Dim In_Use As Integer           '使用中に１
 
@@ -80,7 +80,6 @@ Partial Public Class Form1
         Dim V_center, V_Scale, V_max, V_min, Level1, Level2, Width2, Heg2 As Single
         Dim g As Graphics
         g = e.Graphics
-        Dim SolidBrush1 As Brush = Brushes.White
         Dim pData() As Short
 
         Dim DataLostMarker As Double
@@ -94,7 +93,7 @@ Partial Public Class Form1
         ' Board 0 is the first board, and every DLL call below uses it.
         BoardNo = 0     '１枚目のボード
 
-        If In_Use = -1 Then     'データ表示中Ｍ
+        If In_Use = True Then     'データ表示中Ｍ
             ' Width and height are read before the box is moved and resized below, so every
             ' coordinate in this pass is scaled to the size the box had on entry.
             Width2 = PictureBox1.Width
@@ -107,10 +106,10 @@ Partial Public Class Form1
             PictureBox1.Height = 370
             PictureBox1.Width = 650
 
-            g.FillRectangle(SolidBrush1, 30, 220, Width2, Heg2)  'クリア
+            g.FillRectangle(Brushes.White, 30, 220, Width2, Heg2)  'クリア
             ' Val reads the number that the text starts with, and 0 when it starts with none.
-            V_center = CSng(Val(TextBox7.Text))     'CSng() -> Singleに変換
-            V_Scale = CSng(Val(TextBox8.Text))      'Vルゴ幅
+            V_center = Val(TextBox7.Text)
+            V_Scale = Val(TextBox8.Text)      'Vルゴ幅
 
             ' A zero scale would make V_max equal V_min, and every Y below would then divide by
             ' zero, so 1 is used instead. A negative scale is kept and turns the chart upside
@@ -131,7 +130,7 @@ Partial Public Class Form1
             Level2 = Val(TextBox10.Text) * 256
 
             '■　グラフクリア
-            g.FillRectangle(SolidBrush1, 0, 0, Width2, Heg2)
+            g.FillRectangle(Brushes.White, 0, 0, Width2, Heg2)
             ' A sample equal to V_center maps to Heg2 / 2, so this red line marks the centre
             ' value.
             g.DrawLine(Pens.Red, 0, Heg2 / 2, Width2, Heg2 / 2)    'X軸
